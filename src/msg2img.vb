@@ -31,11 +31,11 @@ Public Class msg2img
                     txtTamImg.Refresh()
                     imagen1 = New Bitmap(.FileName) 'creamos la imagen a partir del nombre encontrado
                     imagen2 = New Bitmap(imagen1.Width, imagen1.Height, Imaging.PixelFormat.Format24bppRgb)
-                    imagen2.SetResolution(imagen1.HorizontalResolution, imagen1.VerticalResolution) ' Se establece la misma resolución para imagen1 e imagen2
+                    If imagen1.HorizontalResolution > 0 Then imagen2.SetResolution(imagen1.HorizontalResolution, imagen1.VerticalResolution) ' Se establece la misma resolución para imagen1 e imagen2
                     Dim g As Graphics = Graphics.FromImage(imagen2)
                     g.DrawImage(imagen1, 0, 0)
                     imagen2b = New Bitmap(imagen1.Width, imagen1.Height, Imaging.PixelFormat.Format24bppRgb)
-                    imagen2b.SetResolution(imagen1.HorizontalResolution, imagen1.VerticalResolution) ' Se establece la misma resolución para imagen1 e imagen2b
+                    If imagen1.HorizontalResolution > 0 Then imagen2b.SetResolution(imagen1.HorizontalResolution, imagen1.VerticalResolution) ' Se establece la misma resolución para imagen1 e imagen2b
                     Dim g1 As Graphics = Graphics.FromImage(imagen2b)
                     g1.DrawImage(imagen1, 0, 0)
 
@@ -58,11 +58,11 @@ Public Class msg2img
                     filas = imagen1.Width
                     num_pixeles = imagen1.Width * imagen1.Height
                     rtxtInfo.Text = "Nombre: " + nombre_archivo + vbCrLf
-                    rtxtInfo.Text = rtxtInfo.Text + "Tamaño: " & imagen1.Width & "x" & imagen1.Height & vbCr
-                    rtxtInfo.Text = rtxtInfo.Text + "       (" & profundidad_bits_img1 & " bits/pixel)" & vbCr
-                    rtxtInfo.Text = rtxtInfo.Text + "       (" & str_Tamano_file(FileLen(.FileName)) & ")" & vbCr & vbCr
-                    rtxtInfo.Text = rtxtInfo.Text + "Capacidad para encriptar:" & vbCr
-                    rtxtInfo.Text = rtxtInfo.Text + "  (usando 35% )   " & str_Tamano_file(Int(35 / 100 * (imagen1.Width * imagen1.Height - 61) / 8)) + vbCr
+                    rtxtInfo.Text = rtxtInfo.Text + "Tamaño: " & imagen1.Width & "x" & imagen1.Height & vbCrLf
+                    rtxtInfo.Text = rtxtInfo.Text + "       (" & profundidad_bits_img1 & " bits/pixel)" & vbCrLf
+                    rtxtInfo.Text = rtxtInfo.Text + "       (" & str_Tamano_file(FileLen(.FileName)) & ")" & vbCrLf & vbCrLf
+                    rtxtInfo.Text = rtxtInfo.Text + "Capacidad para encriptar:" & vbCrLf
+                    rtxtInfo.Text = rtxtInfo.Text + "  (usando 35% )   " & str_Tamano_file(Int(35 / 100 * (imagen1.Width * imagen1.Height - 61) / 8)) + vbCrLf
                     rtxtInfo.SelectionStart = Len("Nombre: ")
                     rtxtInfo.SelectionLength = nombre_archivo.Length()
                     rtxtInfo.SelectionColor = Color.Blue
@@ -81,6 +81,7 @@ Public Class msg2img
         txtArchivo.Text = ""
         rtxtInfo.Text = ""
         PictureBox1.ImageLocation = ""
+        PictureBox1.Image = Nothing
         PictureBox1.Refresh()
         PictureBox2.ImageLocation = ""
         txtLongFile.Text = ""
@@ -449,7 +450,7 @@ Public Class msg2img
                     filas = imagen3.Width
                     num_pixeles = imagen3.Width * imagen3.Height
                     rtxtInfo2.Text = "Nombre: " + nombre_archivo
-                    rtxtInfo2.Text = rtxtInfo2.Text + vbCrLf + "Tamaño: " & imagen3.Width & "x" & imagen3.Height & vbCr & vbCr
+                    rtxtInfo2.Text = rtxtInfo2.Text + vbCrLf + "Tamaño: " & imagen3.Width & "x" & imagen3.Height & vbCrLf & vbCrLf
                     rtxtInfo2.Text = rtxtInfo2.Text + "Información cifrada:"
                     Dim long_nombre_archivo As Integer = rtxtInfo2.TextLength
 
@@ -563,6 +564,7 @@ Public Class msg2img
 
     Private Sub btnNuevo2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles btnNuevo2.Click
         PictureBox3.ImageLocation = ""
+        PictureBox3.Image = Nothing
         txtTexto2.Text = ""
         txtArchivo2.Text = ""
         rtxtInfo2.Text = ""

@@ -5,6 +5,7 @@ Public Class Trabajos
     Public Shared Sub Cifrar(f As msg2img, foto As String, texto As String, Optional archivo As String = Nothing)
         Responder(Elegir(foto))
         f.btnLoad.PerformClick()
+        Imagen_cargada(f.PictureBox1)
         f.txtClave.Text = Clave
         f.txtTexto.Text = texto
         If archivo IsNot Nothing Then
@@ -25,6 +26,7 @@ Public Class Trabajos
         Application.DoEvents()
         Responder(Elegir(ruta))
         f.btnLoad2.PerformClick()
+        Imagen_cargada(f.PictureBox3)
     End Sub
 
     Public Shared Function Adjunto(carpeta As String) As String
@@ -68,12 +70,18 @@ Public Class Trabajos
     Public Sub Abrir_imagen_muestra_sus_datos_y_rechaza_la_de_menos_de_100_pixeles()
         Dim foto = Usuario.Foto(Carpeta(), 200, 150)
         Using f = Ventana()
-            Responder(Elegir(foto))
-            f.btnLoad.PerformClick()
-            Assert.Equal(foto, f.PictureBox1.ImageLocation)
-            For Each dato In {"Nombre: foto.png", "200x150", "(24 bits/pixel)", "(" & str_Tamano_file(FileLen(foto)) & ")",
-                              "(usando 35% )   " & str_Tamano_file(Int(0.35 * (200 * 150 - 61) / 8))}
-                Assert.Contains(dato, f.rtxtInfo.Text)
+            ' Bitmap.Save writes BMP and JPG with no resolution: libgdiplus reads them back at 0 dpi.
+            For Each formato In {("png", Imaging.ImageFormat.Png), ("bmp", Imaging.ImageFormat.Bmp), ("jpg", Imaging.ImageFormat.Jpeg)}
+                Dim ruta = IO.Path.ChangeExtension(foto, formato.Item1)
+                If ruta <> foto Then Call New Bitmap(foto).Save(ruta, formato.Item2)
+                Responder(Elegir(ruta))
+                f.btnLoad.PerformClick()
+                Assert.Equal(ruta, f.PictureBox1.ImageLocation)
+                Assert.Equal(New Size(200, 150), Imagen_cargada(f.PictureBox1).Size)
+                For Each dato In {"Nombre: foto." & formato.Item1, "200x150", "(24 bits/pixel)", "(" & str_Tamano_file(FileLen(ruta)) & ")"}
+                    Assert.Contains(dato, f.rtxtInfo.Text)
+                Next
+                Assert.Contains("  (usando 35% )   " & str_Tamano_file(Int(0.35 * (200 * 150 - 61) / 8)), f.rtxtInfo.Lines)
             Next
 
             Responder(Elegir(Usuario.Foto(Carpeta(), 9, 11)))
@@ -183,12 +191,14 @@ Public Class Trabajos
             Cifrar(f, foto, "Hola")
             f.btnNuevo.PerformClick()
             Assert.Equal("", f.txtTexto.Text & f.rtxtInfo.Text & f.PictureBox1.ImageLocation)
+            Assert.Null(f.PictureBox1.Image)
             Assert.Null(f.PictureBox2.Image)
             Assert.False(f.btnGuardar.Enabled Or f.chkTexto.Checked)
 
             Abrir_cifrada(f, foto)
             f.btnNuevo2.PerformClick()
             Assert.Equal("", f.rtxtInfo2.Text & f.PictureBox3.ImageLocation)
+            Assert.Null(f.PictureBox3.Image)
             Assert.False(f.btnDesencriptar.Enabled)
         End Using
     End Sub
@@ -215,6 +225,7 @@ Public Class Trabajos
         Using f = Ventana()
             Cifrar(f, foto, "Hola", Adjunto(carpeta))
             Abrir_cifrada(f, Guardar(f, carpeta))
+            Assert.Contains("Tamaño: 200x150", f.rtxtInfo2.Lines)
             Assert.EndsWith("Información cifrada:" & vbCrLf & "  - Texto" & vbCrLf & "  - Archivo adjunto", f.rtxtInfo2.Text)
             Assert.True(f.btnDesencriptar.Enabled)
 

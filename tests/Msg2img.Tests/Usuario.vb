@@ -57,6 +57,15 @@ Module Usuario
         Ejecutar("xdotool", $"mousemove {p.X} {p.Y} keydown ctrl+shift click 1 keyup ctrl+shift")
     End Sub
 
+    ' Mono loads an ImageLocation in the background, showing InitialImage meanwhile: waits for it as a user does.
+    Function Imagen_cargada(p As PictureBox) As Image
+        Dim hasta = Now.AddSeconds(10)
+        While p.Image Is p.InitialImage AndAlso Now < hasta
+            Application.DoEvents()
+        End While
+        Return p.Image
+    End Function
+
     Function Ventana() As msg2img
         Mensajes.Clear()
         Responder()
