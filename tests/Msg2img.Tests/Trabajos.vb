@@ -2,10 +2,14 @@
 Public Class Trabajos
     Public Const Clave As String = "clave123"
 
-    Public Shared Sub Cifrar(f As msg2img, foto As String, texto As String, Optional archivo As String = Nothing)
-        Responder(Elegir(foto))
+    Public Shared Sub Abrir(f As msg2img, ruta As String)
+        Responder(Elegir(ruta))
         f.btnLoad.PerformClick()
         Imagen_cargada(f.PictureBox1)
+    End Sub
+
+    Public Shared Sub Cifrar(f As msg2img, foto As String, texto As String, Optional archivo As String = Nothing)
+        Abrir(f, foto)
         f.txtClave.Text = Clave
         f.txtTexto.Text = texto
         If archivo IsNot Nothing Then
@@ -74,18 +78,16 @@ Public Class Trabajos
             For Each formato In {("png", Imaging.ImageFormat.Png), ("bmp", Imaging.ImageFormat.Bmp), ("jpg", Imaging.ImageFormat.Jpeg)}
                 Dim ruta = IO.Path.ChangeExtension(foto, formato.Item1)
                 If ruta <> foto Then Call New Bitmap(foto).Save(ruta, formato.Item2)
-                Responder(Elegir(ruta))
-                f.btnLoad.PerformClick()
+                Abrir(f, ruta)
                 Assert.Equal(ruta, f.PictureBox1.ImageLocation)
-                Assert.Equal(New Size(200, 150), Imagen_cargada(f.PictureBox1).Size)
+                Assert.Equal(New Size(200, 150), f.PictureBox1.Image.Size)
                 For Each dato In {"Nombre: foto." & formato.Item1, "200x150", "(24 bits/pixel)", "(" & str_Tamano_file(FileLen(ruta)) & ")"}
                     Assert.Contains(dato, f.rtxtInfo.Text)
                 Next
                 Assert.Contains("  (usando 35% )   " & str_Tamano_file(Int(0.35 * (200 * 150 - 61) / 8)), f.rtxtInfo.Lines)
             Next
 
-            Responder(Elegir(Usuario.Foto(Carpeta(), 9, 11)))
-            f.btnLoad.PerformClick()
+            Abrir(f, Usuario.Foto(Carpeta(), 9, 11))
             Assert.Contains("La imagen tiene muy pocos píxeles", Mensajes.Last)
         End Using
     End Sub

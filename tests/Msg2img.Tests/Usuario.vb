@@ -58,13 +58,12 @@ Module Usuario
     End Sub
 
     ' Mono loads an ImageLocation in the background, showing InitialImage meanwhile: waits for it as a user does.
-    Function Imagen_cargada(p As PictureBox) As Image
+    Sub Imagen_cargada(p As PictureBox)
         Dim hasta = Now.AddSeconds(10)
         While p.Image Is p.InitialImage AndAlso Now < hasta
             Application.DoEvents()
         End While
-        Return p.Image
-    End Function
+    End Sub
 
     Function Ventana() As msg2img
         Mensajes.Clear()
