@@ -16,38 +16,38 @@ Public Class enviar_correo
         Dim mail As New MailMessage()
         Dim msg2 As New SmtpClient()
         Dim adjunto As Net.Mail.Attachment
-        adjunto = New System.Net.Mail.Attachment(name_img2)
-
-        ' An empty or malformed address throws here, ahead of the Try below.
-        mail.From = New MailAddress(txtFrom.Text)
-        mail.To.Add(txtTo.Text)
-        mail.Body = txtMensajeCorreo.Text
-        mail.Subject = txtAsunto.Text
-        mail.Attachments.Add(adjunto)
-        mail.Priority = MailPriority.Normal
-
-
-        ' Indexes follow the order of cmbCorreo.Items: 0 hotmail, 1 gmail, 2 yahoo. Any other
-        ' index leaves Host unset, so Send fails inside the Try.
-        Select Case cmbCorreo.SelectedIndex
-            Case 0
-                msg2.Port = 25
-                msg2.Host = "smtp.live.com"
-            Case 1
-                msg2.Port = 587
-                msg2.Host = "smtp.gmail.com"
-            Case 2
-                msg2.Port = 25
-                msg2.Host = "smtp.mail.yahoo.com"
-        End Select
-        msg2.EnableSsl = True
-        msg2.Credentials = New System.Net.NetworkCredential(txtFrom.Text, txtContrasena.Text)
         Try
+            adjunto = New System.Net.Mail.Attachment(name_img2)
+            mail.Attachments.Add(adjunto)
+
+            mail.From = New MailAddress(txtFrom.Text)
+            mail.To.Add(txtTo.Text)
+            mail.Body = txtMensajeCorreo.Text
+            mail.Subject = txtAsunto.Text
+            mail.Priority = MailPriority.Normal
+
+
+            ' Indexes follow the order of cmbCorreo.Items: 0 hotmail, 1 gmail, 2 yahoo. Any other
+            ' index leaves Host unset, so Send fails inside the Try.
+            Select Case cmbCorreo.SelectedIndex
+                Case 0
+                    msg2.Port = 25
+                    msg2.Host = "smtp.live.com"
+                Case 1
+                    msg2.Port = 587
+                    msg2.Host = "smtp.gmail.com"
+                Case 2
+                    msg2.Port = 25
+                    msg2.Host = "smtp.mail.yahoo.com"
+            End Select
+            msg2.EnableSsl = True
+            msg2.Credentials = New System.Net.NetworkCredential(txtFrom.Text, txtContrasena.Text)
             msg2.Send(mail)
             MsgBox("Correo enviado")
         Catch ex As Exception
             MsgBox("Correo no enviado. " + ex.Message)
-
+        Finally
+            mail.Dispose()
         End Try
     End Sub
 

@@ -3,7 +3,7 @@ Public Class Correo
     Const Cuenta = "msg2img@hotmail.com", Contrasena = "secreto", Buzon = "/tmp/msg2img-correo"
 
     ' Saves a ciphered image, opens Enviar, sends it and leaves with Salir; gives the message shown.
-    Private Shared Function Enviar(proveedor As Integer, contrasena As String, asunto As String, ByRef imagen As String) As String
+    Private Shared Function Enviar(proveedor As Integer, contrasena As String, asunto As String, ByRef imagen As String, Optional remitente As String = Cuenta) As String
         Dim carpeta = Usuario.Carpeta()
         Using f = Ventana()
             Trabajos.Cifrar(f, Foto(carpeta, 200, 150), "Hola")
@@ -12,7 +12,7 @@ Public Class Correo
             Dim correo = Application.OpenForms.OfType(Of enviar_correo).Single()
             Assert.Equal(" foto-fd2.png", correo.txtAdjunto.Text)
             correo.cmbCorreo.SelectedIndex = proveedor
-            correo.txtFrom.Text = Cuenta
+            correo.txtFrom.Text = remitente
             correo.txtContrasena.Text = contrasena
             correo.txtTo.Text = "amiga@gmail.com"
             correo.txtAsunto.Text = asunto
@@ -36,7 +36,8 @@ Public Class Correo
     End Sub
 
     <Fact>
-    Public Sub Enviar_con_otra_contrasena_no_envia()
+    Public Sub Enviar_con_otra_contrasena_o_sin_remitente_no_envia()
         Assert.StartsWith("Correo no enviado. ", Enviar(1, "otra", "Foto", Nothing))
+        Assert.StartsWith("Correo no enviado. ", Enviar(1, Contrasena, "Foto", Nothing, ""))
     End Sub
 End Class
