@@ -34,10 +34,12 @@ Public Class msg2img
                     If imagen1.HorizontalResolution > 0 Then imagen2.SetResolution(imagen1.HorizontalResolution, imagen1.VerticalResolution) ' Se establece la misma resolución para imagen1 e imagen2
                     Dim g As Graphics = Graphics.FromImage(imagen2)
                     g.DrawImage(imagen1, 0, 0)
+                    g.Dispose()
                     imagen2b = New Bitmap(imagen1.Width, imagen1.Height, Imaging.PixelFormat.Format24bppRgb)
                     If imagen1.HorizontalResolution > 0 Then imagen2b.SetResolution(imagen1.HorizontalResolution, imagen1.VerticalResolution) ' Se establece la misma resolución para imagen1 e imagen2b
                     Dim g1 As Graphics = Graphics.FromImage(imagen2b)
                     g1.DrawImage(imagen1, 0, 0)
+                    g1.Dispose()
 
                     Dim profundidad_bits_img1 As Int16 = Image.GetPixelFormatSize(imagen1.PixelFormat)
                     Dim profundidad_bits_img2 As Int16 = Image.GetPixelFormatSize(imagen2.PixelFormat)
@@ -156,6 +158,9 @@ Public Class msg2img
             Dim c As Color = imagen2.GetPixel(1, 2)
             Dim num_code As Integer = CInt(c.R) + c.G + c.B + (imagen2.Width + imagen2.Height) Mod 1000
             Dim rando1 As Random = New Random(num_code) ' para elegir pixel
+            columnas = imagen2.Height
+            filas = imagen2.Width
+            num_pixeles = imagen2.Width * imagen2.Height
             Inicializar_tabla()
             indice_pixel = 1
             num_img = 1
@@ -582,6 +587,9 @@ Public Class msg2img
         Dim c As Color = imagen3.GetPixel(1, 2)
         Dim num_code As Integer = CInt(c.R) + c.G + c.B + (imagen3.Width + imagen3.Height) Mod 1000
         Dim rando1 As Random = New Random(num_code) ' para elegir pixel
+        columnas = imagen3.Height
+        filas = imagen3.Width
+        num_pixeles = imagen3.Width * imagen3.Height
         Inicializar_tabla()
         indice_pixel = 1
         While indice_pixel < 62
@@ -637,6 +645,7 @@ Public Class msg2img
         Dim j As Integer
         Dim porcentaje_actual As Integer = 0
 
+        btnDesencriptar_Click(sender, e)
         Rnd(-1)
         Dim c As Color = imagen3.GetPixel(1, 2)
         Dim num_code As Integer = CInt(c.R) + c.G + c.B + (imagen3.Width + imagen3.Height) Mod 1000

@@ -3,6 +3,8 @@ Public Class Trabajos
     Public Const Clave As String = "clave123"
 
     Public Shared Sub Abrir(f As msg2img, ruta As String)
+        f.TabControl1.SelectedIndex = 0
+        Application.DoEvents()
         Responder(Elegir(ruta))
         f.btnLoad.PerformClick()
         Imagen_cargada(f.PictureBox1)
@@ -136,6 +138,15 @@ Public Class Trabajos
             Assert.Same(imagen2, f.PictureBox2.Image)
             Assert.True(f.btnGuardar.Enabled)
             Assert.True(Enumerable.Range(0, 150).Any(Function(y) imagen1.GetPixel(100, y) <> imagen2.GetPixel(100, y)))
+
+            ' A larger image opened on the other tab in between changes nothing here.
+            Abrir_cifrada(f, Foto(Usuario.Carpeta(), 300, 250))
+            f.TabControl1.SelectedIndex = 0
+            f.btnEncriptar.PerformClick()
+            Abrir_cifrada(f, Guardar(f, carpeta))
+            f.txtClave2.Text = Clave
+            f.btnDesencriptar.PerformClick()
+            Assert.Equal("Hola", f.txtTexto2.Text)
         End Using
     End Sub
 
@@ -251,6 +262,9 @@ Public Class Trabajos
             f.btnDesencriptar.PerformClick()
             Assert.NotEqual(texto, f.txtTexto2.Text)
 
+            ' A larger image opened on the other tab in between changes nothing here.
+            Abrir(f, Foto(Usuario.Carpeta(), 300, 250))
+            f.TabControl1.SelectedIndex = 1
             f.txtClave2.Text = Clave
             f.btnDesencriptar.PerformClick()
             Assert.Equal(texto, f.txtTexto2.Text)
@@ -268,6 +282,11 @@ Public Class Trabajos
             Abrir_cifrada(f, Guardar(f, carpeta))
             f.txtClave2.Text = Clave
             f.btnDesencriptar.PerformClick()
+            ' Neither a first Guardar como left without saving nor an encryption on the other tab changes the file.
+            Responder()
+            f.btnSalvar2.PerformClick()
+            Cifrar(f, Foto(Usuario.Carpeta(), 300, 250), "Adiós")
+            f.TabControl1.SelectedIndex = 1
             Dim salida = IO.Path.Combine(carpeta, "salida.bin")
             Responder(Elegir(salida), Pulsar(DialogResult.No))
             f.btnSalvar2.PerformClick()
