@@ -67,6 +67,7 @@ Module Usuario
 
     Function Ventana() As msg2img
         Mensajes.Clear()
+        respuestas.Clear()
         Responder()
         Dim f As New msg2img
         f.Show()
