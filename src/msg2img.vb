@@ -302,8 +302,8 @@ Public Class msg2img
     Private Sub Escribir_file(ByRef rando As Random)
         Dim dato As Byte
         Dim dato2, dato3, dato4, dato5 As Byte
-        Dim porcentaje As Integer = 5
-        Dim porcentaje_egresado As Integer = 0
+        Dim porcentaje_aumento As Integer = 5
+        Dim porcentaje_actual As Integer = 0
 
         ' Escribir en la imagen el nombre del archivo
         offset = 0
@@ -335,9 +335,9 @@ Public Class msg2img
 
                     Escribir_dato(cifrar(dato), 8, rando)
 
-                    If (indice_datos / long_datos) * 100 >= porcentaje_egresado + porcentaje Then
-                        porcentaje_egresado += porcentaje
-                        txtMensaje.Text = "Encriptando mensaje... (" & porcentaje_egresado & "%)"
+                    If (indice_datos / long_datos) * 100 >= porcentaje_actual + porcentaje_aumento Then
+                        porcentaje_actual += porcentaje_aumento
+                        txtMensaje.Text = "Encriptando mensaje... (" & porcentaje_actual & "%)"
                         txtMensaje.Refresh()
                     End If
                     indice_datos = indice_datos + 1
@@ -641,7 +641,7 @@ Public Class msg2img
         Dim x, y As Integer
         Dim dato As Long = 0
         Dim dato2 As Byte
-        Dim k As Integer = 5
+        Dim porcentaje_aumento As Integer = 5
         Dim j As Integer
         Dim porcentaje_actual As Integer = 0
 
@@ -685,8 +685,8 @@ Public Class msg2img
                 For i As Long = 1 To dato
                     dato2 = Leer_dato(8, rando1)
                     fi.WriteByte(descifrar(dato2))
-                    If (i / dato) * 100 >= porcentaje_actual + k Then
-                        porcentaje_actual += k
+                    If (i / dato) * 100 >= porcentaje_actual + porcentaje_aumento Then
+                        porcentaje_actual += porcentaje_aumento
                         txtMensaje.Text = "Guardando archivo... (" & porcentaje_actual & "%)"
                         txtMensaje.Refresh()
                     End If
@@ -827,14 +827,14 @@ Public Class msg2img
     End Sub
     Private Sub Hallar_img2b()
         Dim aux1, aux2 As Color
-        Dim tot_pixelesInf, tot_pixeles_actuales, tot_pixeles_encofri As Long
+        Dim tot_pixelesInf, tot_pixeles_modificados, tot_pixeles_recorridos As Long
         Dim cont_r, cont_g, cont_b As Long
         Dim porcentaje_actual, porcentaje_aumento As Integer
         Dim mj As String
 
         tot_pixelesInf = 0
-        tot_pixeles_actuales = 0
-        tot_pixeles_encofri = 0
+        tot_pixeles_modificados = 0
+        tot_pixeles_recorridos = 0
         cont_b = 0
         cont_g = 0
         cont_r = 0
@@ -863,11 +863,11 @@ Public Class msg2img
                             imagen2b.SetPixel(i, j, Color.Blue)
                             cont_b = cont_b + 1
                         End If
-                        tot_pixeles_actuales = tot_pixeles_actuales + 1
+                        tot_pixeles_modificados = tot_pixeles_modificados + 1
                     End If
                 End If
-                tot_pixeles_encofri = tot_pixeles_encofri + 1
-                If (tot_pixeles_encofri / (imagen2b.Width * imagen2b.Height)) * 100 >= porcentaje_actual + porcentaje_aumento Then
+                tot_pixeles_recorridos = tot_pixeles_recorridos + 1
+                If (tot_pixeles_recorridos / (imagen2b.Width * imagen2b.Height)) * 100 >= porcentaje_actual + porcentaje_aumento Then
                     porcentaje_actual += porcentaje_aumento
                     txtMensaje.Text = "Creando imagen... (" & porcentaje_actual & "%)"
                     txtMensaje.Refresh()
@@ -879,10 +879,10 @@ Public Class msg2img
         txtMensaje.Text = ""
         txtMensaje.Refresh()
         mj = "Píxeles con información: " & Int(1000 * (100 * tot_pixelesInf / (imagen2b.Width * imagen2b.Height)) + 0.5) / 1000 & "%" & vbCrLf
-        mj = mj & "Píxeles modificados: " & Int(1000 * (100 * tot_pixeles_actuales / (imagen2b.Width * imagen2b.Height)) + 0.5) / 1000 & "%" & vbCrLf
-        mj = mj & "                     R -> " & Int(1000 * (100 * cont_r / tot_pixeles_actuales) + 0.5) / 1000 & "%" & vbCrLf
-        mj = mj & "                     G -> " & Int(1000 * (100 * cont_g / tot_pixeles_actuales) + 0.5) / 1000 & "%" & vbCrLf
-        mj = mj & "                     B -> " & Int(1000 * (100 * cont_b / tot_pixeles_actuales) + 0.5) / 1000 & "%"
+        mj = mj & "Píxeles modificados: " & Int(1000 * (100 * tot_pixeles_modificados / (imagen2b.Width * imagen2b.Height)) + 0.5) / 1000 & "%" & vbCrLf
+        mj = mj & "                     R -> " & Int(1000 * (100 * cont_r / tot_pixeles_modificados) + 0.5) / 1000 & "%" & vbCrLf
+        mj = mj & "                     G -> " & Int(1000 * (100 * cont_g / tot_pixeles_modificados) + 0.5) / 1000 & "%" & vbCrLf
+        mj = mj & "                     B -> " & Int(1000 * (100 * cont_b / tot_pixeles_modificados) + 0.5) / 1000 & "%"
 
         MsgBox(mj)
 
