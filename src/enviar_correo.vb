@@ -14,11 +14,9 @@ Public Class enviar_correo
     Private Sub Button1_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button1.Click
 
         Dim mail As New MailMessage()
-        Dim msg2 As New SmtpClient()
-        Dim adjunto As Net.Mail.Attachment
+        Dim cliente_smtp As New SmtpClient()
         Try
-            adjunto = New System.Net.Mail.Attachment(name_img2)
-            mail.Attachments.Add(adjunto)
+            mail.Attachments.Add(New Attachment(name_img2))
 
             mail.From = New MailAddress(txtFrom.Text)
             mail.To.Add(txtTo.Text)
@@ -31,18 +29,18 @@ Public Class enviar_correo
             ' index leaves Host unset, so Send fails inside the Try.
             Select Case cmbCorreo.SelectedIndex
                 Case 0
-                    msg2.Port = 25
-                    msg2.Host = "smtp.live.com"
+                    cliente_smtp.Port = 25
+                    cliente_smtp.Host = "smtp.live.com"
                 Case 1
-                    msg2.Port = 587
-                    msg2.Host = "smtp.gmail.com"
+                    cliente_smtp.Port = 587
+                    cliente_smtp.Host = "smtp.gmail.com"
                 Case 2
-                    msg2.Port = 25
-                    msg2.Host = "smtp.mail.yahoo.com"
+                    cliente_smtp.Port = 25
+                    cliente_smtp.Host = "smtp.mail.yahoo.com"
             End Select
-            msg2.EnableSsl = True
-            msg2.Credentials = New System.Net.NetworkCredential(txtFrom.Text, txtContrasena.Text)
-            msg2.Send(mail)
+            cliente_smtp.EnableSsl = True
+            cliente_smtp.Credentials = New System.Net.NetworkCredential(txtFrom.Text, txtContrasena.Text)
+            cliente_smtp.Send(mail)
             MsgBox("Correo enviado")
         Catch ex As Exception
             MsgBox("Correo no enviado. " + ex.Message)
