@@ -56,8 +56,8 @@ Public Class msg2img
 
                     Dim nombre_archivo As String = Extraer_nombre_file(.FileName)
                     PictureBox1.ImageLocation = .FileName
-                    columnas = imagen1.Height
-                    filas = imagen1.Width
+                    filas = imagen1.Height
+                    columnas = imagen1.Width
                     num_pixeles = imagen1.Width * imagen1.Height
                     rtxtInfo.Text = "Nombre: " + nombre_archivo + vbCrLf
                     rtxtInfo.Text = rtxtInfo.Text + "Tamaño: " & imagen1.Width & "x" & imagen1.Height & vbCrLf
@@ -158,8 +158,8 @@ Public Class msg2img
             Dim c As Color = imagen2.GetPixel(1, 2)
             Dim num_code As Integer = CInt(c.R) + c.G + c.B + (imagen2.Width + imagen2.Height) Mod 1000
             Dim rando1 As Random = New Random(num_code) ' para elegir pixel
-            columnas = imagen2.Height
-            filas = imagen2.Width
+            filas = imagen2.Height
+            columnas = imagen2.Width
             num_pixeles = imagen2.Width * imagen2.Height
             Inicializar_tabla()
             indice_pixel = 1
@@ -370,22 +370,22 @@ Public Class msg2img
             y = (posicion_pixel - 1) Mod 5 + 1
             color_pseudoaleat = CByte(x * 10 ^ y Mod 10)
 
-            Buscar_pixel(rando, fila, colu)
+            Buscar_pixel(rando, colu, fila)
             bit = GetBit(dato, i)
-            pixelAleat = imagen2.GetPixel(fila, colu)
+            pixelAleat = imagen2.GetPixel(colu, fila)
             Select Case color_pseudoaleat Mod 3
                 Case 0
                     canal = pixelAleat.R
                     PutBit(canal, 1, bit)
-                    imagen2.SetPixel(fila, colu, Color.FromArgb(canal, pixelAleat.G, pixelAleat.B))
+                    imagen2.SetPixel(colu, fila, Color.FromArgb(canal, pixelAleat.G, pixelAleat.B))
                 Case 1
                     canal = pixelAleat.G
                     PutBit(canal, 1, bit)
-                    imagen2.SetPixel(fila, colu, Color.FromArgb(pixelAleat.R, canal, pixelAleat.B))
+                    imagen2.SetPixel(colu, fila, Color.FromArgb(pixelAleat.R, canal, pixelAleat.B))
                 Case 2
                     canal = pixelAleat.B
                     PutBit(canal, 1, bit)
-                    imagen2.SetPixel(fila, colu, Color.FromArgb(pixelAleat.R, pixelAleat.G, canal))
+                    imagen2.SetPixel(colu, fila, Color.FromArgb(pixelAleat.R, pixelAleat.G, canal))
             End Select
             indice_pixel = indice_pixel + 1
         Next
@@ -410,8 +410,8 @@ Public Class msg2img
             y = (posicion_pixel - 1) Mod 5 + 1
             color_pseudoaleat = CByte(x * 10 ^ y Mod 10)
 
-            Buscar_pixel(rando, fila, colu)
-            pixelAleat = imagen3.GetPixel(fila, colu)
+            Buscar_pixel(rando, colu, fila)
+            pixelAleat = imagen3.GetPixel(colu, fila)
             Select Case color_pseudoaleat Mod 3
                 Case 0
                     bin = GetBit(pixelAleat.R, 1)
@@ -451,8 +451,8 @@ Public Class msg2img
                     PictureBox3.ImageLocation = .FileName
                     imagen3 = New Bitmap(.FileName)
                     Dim nombre_archivo As String = Extraer_nombre_file(.FileName)
-                    columnas = imagen3.Height
-                    filas = imagen3.Width
+                    filas = imagen3.Height
+                    columnas = imagen3.Width
                     num_pixeles = imagen3.Width * imagen3.Height
                     rtxtInfo2.Text = "Nombre: " + nombre_archivo
                     rtxtInfo2.Text = rtxtInfo2.Text + vbCrLf + "Tamaño: " & imagen3.Width & "x" & imagen3.Height & vbCrLf & vbCrLf
@@ -587,13 +587,13 @@ Public Class msg2img
         Dim c As Color = imagen3.GetPixel(1, 2)
         Dim num_code As Integer = CInt(c.R) + c.G + c.B + (imagen3.Width + imagen3.Height) Mod 1000
         Dim rando1 As Random = New Random(num_code) ' para elegir pixel
-        columnas = imagen3.Height
-        filas = imagen3.Width
+        filas = imagen3.Height
+        columnas = imagen3.Width
         num_pixeles = imagen3.Width * imagen3.Height
         Inicializar_tabla()
         indice_pixel = 1
         While indice_pixel < 62
-            Buscar_pixel(rando1, y, x)
+            Buscar_pixel(rando1, x, y)
             indice_pixel = indice_pixel + 1
         End While
         If txtClave2.TextLength = 0 Then
@@ -654,7 +654,7 @@ Public Class msg2img
         j = indice_pixel
         indice_pixel = 1
         While indice_pixel < j
-            Buscar_pixel(rando1, y, x)
+            Buscar_pixel(rando1, x, y)
             indice_pixel = indice_pixel + 1
         End While
 
@@ -773,15 +773,15 @@ Public Class msg2img
     End Sub
 
 
-    Private Sub Buscar_pixel(ByRef rando As Random, ByRef fila As Integer, ByRef colu As Integer)
+    Private Sub Buscar_pixel(ByRef rando As Random, ByRef colu As Integer, ByRef fila As Integer)
 
         Dim hallada As Boolean = False
         While Not hallada
-            fila = rando.Next(0, filas)
             colu = rando.Next(0, columnas)
-            If tabla(fila, colu) = 0 Then
+            fila = rando.Next(0, filas)
+            If tabla(colu, fila) = 0 Then
                 hallada = True
-                tabla(fila, colu) = 1
+                tabla(colu, fila) = 1
             End If
         End While
 
