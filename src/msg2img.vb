@@ -436,7 +436,7 @@ Public Class msg2img
             hay_sitio = False
         End If
 
-        Return (hay_sitio)
+        Return hay_sitio
     End Function
 
 
